@@ -1,6 +1,8 @@
 Imports mshtml
 
 Module utils
+    ' The url patterns of the Filters dialog, handed to the spider at each start.
+    Public excluded_urls As New List(Of String), count_only_urls As New List(Of String)
     ''' <summary>
     ''' Commas, hyphens, periods and whitespace all separate words, so "e-mail" counts 2 and "3.5"
     ''' gives two numeric tokens. With not_count_numeric 1, tokens IsNumeric accepts are skipped.
@@ -152,7 +154,7 @@ Module utils
     Sub writelog(ByVal msg As String)
         ' Any failure to write the event log is ignored.
         Try
-            EventLog.WriteEntry("TransAbacus", msg, EventLogEntryType.Warning)
+            EventLog.WriteEntry("ElriLix", msg, EventLogEntryType.Warning)
         Catch ex As Exception
 
         End Try
