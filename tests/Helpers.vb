@@ -85,3 +85,40 @@ Module Messages
         Return count
     End Function
 End Module
+
+Module UI
+    Private ReadOnly work As New Concurrent.BlockingCollection(Of Action)
+    Private ReadOnly ui_thread As Threading.Thread = start_ui_thread()
+
+    Private Function start_ui_thread() As Threading.Thread
+        Dim t As New Threading.Thread(Sub()
+                                          For Each action As Action In work.GetConsumingEnumerable()
+                                              action()
+                                          Next
+                                      End Sub)
+        t.SetApartmentState(Threading.ApartmentState.STA)
+        t.IsBackground = True
+        t.Start()
+        Return t
+    End Function
+
+    ''' <summary>
+    ''' Runs a test on the one thread that shows every form of the tests, as the program has one,
+    ''' after the settings are put back to their defaults.
+    ''' </summary>
+    Sub run_on_ui(ByVal test As Action)
+        Dim failure As Exception = Nothing
+        Dim done As New Threading.ManualResetEvent(False)
+        work.Add(Sub()
+                     Try
+                         reset_settings()
+                         test()
+                     Catch ex As Exception
+                         failure = ex
+                     End Try
+                     done.Set()
+                 End Sub)
+        done.WaitOne()
+        If failure IsNot Nothing Then Runtime.ExceptionServices.ExceptionDispatchInfo.Capture(failure).Throw()
+    End Sub
+End Module
