@@ -19,6 +19,26 @@ Public Class CrawlTests
     End Sub
 
     <Fact>
+    Public Sub Follows_a_redirect_frames_an_image_map_and_an_iframe()
+        run_on_ui(Sub()
+            Using site As New TestSite
+                site.Redirects("/go") = "/frames.html"
+                site.Pages("/frames.html") = "<html><head><title>Frames</title></head><frameset cols=""50%,50%""><frame src=""left.html""><frame src=""right.html""></frameset></html>"
+                site.Pages("/left.html") = "<html><body><p>Left side</p><img src=""map.png"" usemap=""#m""><map name=""m""><area href=""mapped.html""></map><iframe src=""inner.html""></iframe></body></html>"
+                site.Pages("/right.html") = "<html><body><p>Right side</p></body></html>"
+                site.Pages("/mapped.html") = "<html><body><p>Reached by the map</p></body></html>"
+                site.Pages("/inner.html") = "<html><body><p>Inside the iframe</p></body></html>"
+                Dim grid As DataGridView = crawl(site, "go")
+                Assert.Equal(site.Url & "frames.html", grid.Rows(1).Cells(1).Value)
+                Assert.Equal("0 0 0 0 2 2", row_of(grid, site.Url & "right.html"))
+                Assert.Equal("0 0 0 0 4 4", row_of(grid, site.Url & "mapped.html"))
+                Assert.Equal("0 0 0 0 3 3", row_of(grid, site.Url & "inner.html"))
+                Assert.Equal(6, grid.Rows.Count)
+            End Using
+        End Sub)
+    End Sub
+
+    <Fact>
     Public Sub Settings_choices_hide_zero_word_pages_and_errors_and_skip_numbers()
         run_on_ui(Sub()
             WindowsApplication1.My.Settings.Hide_0_words = "1"

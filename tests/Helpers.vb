@@ -12,7 +12,7 @@ Module Helpers
         Dim site As New TestSite
         site.Pages("/index.html") = "<html><head><title>Home Page</title>" &
             "<meta name=""description"" content=""A small test site""><meta name=""keywords"" content=""test, site""></head>" &
-            "<body><h1>Welcome</h1><p>Our shop sells fine tea.</p><img src=""logo.png"" alt=""Shop logo"">" &
+            "<body><!-- Hidden note --><script>var words = 'not counted';</script><div style=""display: none"">Hidden words here</div><h1>Welcome</h1><p>Our shop sells fine tea.</p><img src=""logo.png"" alt=""Shop logo"">" &
             "<a href=""about.html"">About us</a> <a href=""/products/list.html"">Products</a> <a href=""http://example.invalid/"">Elsewhere</a>" &
             " <a href=""mailto:shop@example.invalid"">Mail</a> <a href=""numbers.html"">Numbers</a> <a href=""missing.html"">Old</a></body></html>"
         site.Pages("/about.html") = "<html><head><title>About</title></head><body><p>Our shop sells fine tea.</p>" &

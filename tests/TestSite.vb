@@ -9,6 +9,7 @@ Public Class TestSite
 
     Public ReadOnly Pages As New Dictionary(Of String, Object) 'path -> String or Byte()
     Public ReadOnly Gzipped As New HashSet(Of String)
+    Public ReadOnly Redirects As New Dictionary(Of String, String) 'path -> location
     Public SetsCookie, NeedsCookie, Held As String 'paths
     Public HeldRequested As Boolean
     Public ReadOnly Url As String
@@ -42,7 +43,10 @@ Public Class TestSite
             HeldRequested = True
             release.WaitOne(15000)
         End If
-        If Not Pages.ContainsKey(path) OrElse (path = NeedsCookie AndAlso context.Request.Cookies("session") Is Nothing) Then
+        If Redirects.ContainsKey(path) Then
+            response.StatusCode = 302
+            response.AddHeader("Location", Redirects(path))
+        ElseIf Not Pages.ContainsKey(path) OrElse (path = NeedsCookie AndAlso context.Request.Cookies("session") Is Nothing) Then
             response.StatusCode = 404
         Else
             Dim body As Byte() = If(TypeOf Pages(path) Is String, Text.Encoding.UTF8.GetBytes(CStr(Pages(path))), CType(Pages(path), Byte()))
