@@ -126,7 +126,6 @@ Public Class CrawlTests
                 Assert.Equal("2 4 2 2 13 23", totals(grid))
                 Assert.True(main.BStart.Enabled)
             End Using
-            main.Close() 'the next test gets a main window whose spider is not still waiting for a page
         End Sub)
     End Sub
 

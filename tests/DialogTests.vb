@@ -37,7 +37,6 @@ Public Class DialogTests
             settings.Show()
             Assert.True(settings.C0words.Checked And settings.Crtf.Checked And Not settings.Cpdf.Checked)
             Assert.Equal("GET", settings.ComboBox1.Text)
-            settings.Close()
         End Sub)
     End Sub
 
@@ -76,7 +75,6 @@ Public Class DialogTests
             Dim viewer As WindowsApplication1.LogViewer = WindowsApplication1.My.Forms.LogViewer
             viewer.Show()
             Assert.Contains(message, viewer.DataGridView1.Rows.Cast(Of DataGridViewRow).Select(Function(r) CStr(r.Cells(1).Value)))
-            viewer.Close()
         End Sub)
     End Sub
 
@@ -93,7 +91,6 @@ Public Class DialogTests
             dialog.BRegister.PerformClick()
             Assert.Equal("The serial number is not valid.", dialog.LInfo.Text)
             Assert.False(File.Exists(reg_file))
-            dialog.Close()
         End Sub)
     End Sub
 End Class

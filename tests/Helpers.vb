@@ -104,7 +104,7 @@ Module UI
 
     ''' <summary>
     ''' Runs a test on the one thread that shows every form of the tests, as the program has one,
-    ''' after the settings are put back to their defaults.
+    ''' after the settings are put back to their defaults, and closes the forms it opened.
     ''' </summary>
     Sub run_on_ui(ByVal test As Action)
         Dim failure As Exception = Nothing
@@ -115,6 +115,10 @@ Module UI
                          test()
                      Catch ex As Exception
                          failure = ex
+                     Finally
+                         For Each f As Form In Application.OpenForms.Cast(Of Form).ToList
+                             f.Close() 'the next test gets new forms, a new spider among them
+                         Next
                      End Try
                      done.Set()
                  End Sub)
