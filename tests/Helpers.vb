@@ -24,7 +24,7 @@ Module Helpers
     End Function
 
     ''' <summary>
-    ''' Puts every setting back to its default, empties the filters and unticks raw count.
+    ''' Puts every setting back to its default and empties the filters.
     ''' </summary>
     Sub reset_settings()
         WindowsApplication1.My.Settings.Hide_0_words = "0"
@@ -36,7 +36,6 @@ Module Helpers
         WindowsApplication1.My.Settings.reg_method = "POST"
         excluded_urls.Clear()
         count_only_urls.Clear()
-        WindowsApplication1.My.Forms.Main.CRaw.Checked = False
     End Sub
 
     ''' <summary>
