@@ -71,9 +71,17 @@ Public Class CrawlTests
         run_on_ui(Sub()
             Dim filters As WindowsApplication1.Filters = WindowsApplication1.My.Forms.Filters
             filters.Show()
+            For Each b As Button In {filters.BOk, filters.BCancel}
+                Assert.True(filters.ClientRectangle.Contains(filters.RectangleToClient(b.RectangleToScreen(b.ClientRectangle))), b.Text & " lies outside the dialog")
+            Next
             filters.TUrl_exclude.Text = "*products*"
             filters.BAdd_exclude.PerformClick()
             filters.BOk.PerformClick()
+            filters = WindowsApplication1.My.Forms.Filters
+            filters.Show()
+            filters.BClear_exclude.PerformClick()
+            filters.BCancel.PerformClick()
+            Assert.Equal({"*products*"}, excluded_urls)
             Using site As TestSite = shop_site()
                 Dim grid As DataGridView = crawl(site)
                 Assert.Null(row_of(grid, site.Url & "products/list.html"))
