@@ -17,6 +17,7 @@ Public Class LogViewer
                 DataGridView1.Rows.Add(message)
             End If
         Next
+        l.Dispose()
     End Sub
 
 

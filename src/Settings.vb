@@ -135,7 +135,7 @@ Public Class Settings
 
             ' Save runs only if every step above succeeds. Any exception skips it, and values
             ' already assigned stay unsaved here.
-            My.Settings.reg_method = ComboBox1.SelectedItem.ToString
+            My.Settings.reg_method = ComboBox1.Text
             My.Settings.Save()
         Catch ex As Exception
             MsgBox("Error saving configuration file")

@@ -185,12 +185,12 @@ Public Class spider
 
 	ReadOnly Property getunspideredurl(ByVal i As Integer) As String
 		Get
-			If Me.unspidered_list.Count > i + 1 Then Return unspidered_list(i) Else Return ""
+			If Me.unspidered_list.Count > i Then Return unspidered_list(i) Else Return ""
 		End Get
 	End Property
 	ReadOnly Property getspideredurl(ByVal i As Integer) As String
 		Get
-			If Me.spidered_list.Count > i + 1 Then Return spidered_list(i) Else Return ""
+			If Me.spidered_list.Count > i Then Return spidered_list(i) Else Return ""
 		End Get
 	End Property
 	ReadOnly Property getunspideredfile(ByVal i As Integer) As String
@@ -210,8 +210,10 @@ Public Class spider
 	ReadOnly Property CrawlNext() As Integer
 		Get
 			Dim uri As Uri
+			Dim url As String = ""
 			Try
 				If Me.unspidered_list.Count > 0 Then
+					url = unspidered_list(0)
 					uri = New Uri(unspidered_list(0))
 					Me.got_response = False
 					' The handler is added for this download and removed after the wait. Leaving
@@ -278,14 +280,13 @@ Public Class spider
 				Else 'There are no more unspidered webpages to spider
 					Return 0
 				End If
-			Catch web_ex As System.Net.WebException
-			Catch ai As System.AccessViolationException
 			Catch ex As Exception
-				' Any other error moves the head url to failed_list, so the same url is not
-				' retried forever.
-				LastURL = unspidered_list(0)
-				failed_list.Add(unspidered_list(0))
-				unspidered_list.RemoveAt(0)
+				' Any error moves the url being processed to failed_list, so the same url is not
+				' retried forever. When crawl1 fails, that url has already moved to spidered_list.
+				RemoveHandler wc.DownloadStringCompleted, AddressOf get_html_async
+				LastURL = url
+				If Not unspidered_list.Remove(url) Then spidered_list.Remove(url)
+				failed_list.Add(url)
 				LastHtml = Nothing
 				utils.writelog(ex.Message + vbCrLf & ex.StackTrace)
 				Return 1
@@ -294,7 +295,7 @@ Public Class spider
 	End Property
 	ReadOnly Property file_spidered(ByVal i As Integer) As Integer
 		Get
-			If Not spidered_file_list.Count < i Then
+			If Not unspidered_file_list.Count < i + 1 Then
 				spidered_file_list.Add(unspidered_file_list(i))
 				unspidered_file_list.RemoveAt(i)
 				Return 1
@@ -324,7 +325,7 @@ Public Class spider
 			excluded_list.Clear()
 			For i = 0 To value.Count - 1
 				d = value(i)
-				d = d.Replace("*", ".*")
+				d = Regex.Escape(d).Replace("\*", ".*")
 				excluded_list.Add(d)
 			Next i
 		End Set
@@ -335,7 +336,7 @@ Public Class spider
 			count_only_list.Clear()
 			For i = 0 To value.Count - 1
 				d = value(i)
-				d = d.Replace("*", ".*")
+				d = Regex.Escape(d).Replace("\*", ".*")
 				count_only_list.Add(d)
 			Next i
 		End Set
@@ -371,9 +372,9 @@ Public Class spider
 			hreflink = CanonizeURL1(hreflink)
 			hreflink = Replace(hreflink, "&amp;", "&")
 			already_contained = False
-			' The first filter, same domain and not mailto or javascript, runs before the
-			' duplicate checks. Links that fail it are not recorded in any list.
-			If this_domain(hreflink) And InStr(hreflink, "mailto:") = 0 And InStr(hreflink, "javascript:") = 0 Then
+			' The first filter, not mailto or javascript, runs before the duplicate checks.
+			' Links that fail it are not recorded in any list.
+			If InStr(hreflink, "mailto:") = 0 And InStr(hreflink, "javascript:") = 0 Then
 				'first: a little speedup
 				already_contained = unspidered_list.Contains(hreflink)
 				If Not already_contained Then
@@ -419,7 +420,7 @@ Public Class spider
 
 			hreflink = Replace(hreflink, "&amp;", "&")
 			already_contained = False
-			If this_domain(hreflink) And InStr(hreflink, "mailto:") = 0 And InStr(hreflink, "javascript:") = 0 Then
+			If InStr(hreflink, "mailto:") = 0 And InStr(hreflink, "javascript:") = 0 Then
 				'first: a little speedup
 				already_contained = unspidered_list.Contains(hreflink)
 				If Not already_contained Then
@@ -460,7 +461,7 @@ Public Class spider
 			hreflink = Replace(hreflink, "&amp;", "&")
 
 			already_contained = False
-			If this_domain(hreflink) And InStr(hreflink, "mailto:") = 0 Then
+			If InStr(hreflink, "mailto:") = 0 Then
 				'first: a little speedup
 				already_contained = unspidered_list.Contains(hreflink)
 				If Not already_contained Then
@@ -500,7 +501,7 @@ Public Class spider
 			hreflink = Replace(hreflink, "&amp;", "&")
 
 			already_contained = False
-			If this_domain(hreflink) And InStr(hreflink, "mailto:") = 0 Then
+			If InStr(hreflink, "mailto:") = 0 Then
 				'first: a little speedup
 				already_contained = unspidered_list.Contains(hreflink)
 				If Not already_contained Then
@@ -706,14 +707,14 @@ Public Class spider
 				Else
 					input_buffer = input_buffer.Remove(0, 2)
 				End If
-			ElseIf (InStr(input_buffer, "/./") = 1 Or InStr(input_buffer, "/.") = 1) And InStr(input_buffer, "/..") <> 1 Then
+			ElseIf (InStr(input_buffer, "/./") = 1 Or input_buffer = "/.") And InStr(input_buffer, "/..") <> 1 Then
 				If InStr(input_buffer, "/./") = 1 Then
 					input_buffer = input_buffer.Remove(0, 3)
 				Else
 					input_buffer = input_buffer.Remove(0, 2)
 				End If
 				input_buffer = "/" & input_buffer
-			ElseIf InStr(input_buffer, "/../") = 1 Or InStr(input_buffer, "/..") = 1 Then
+			ElseIf InStr(input_buffer, "/../") = 1 Or input_buffer = "/.." Then
 				If InStr(input_buffer, "/../") = 1 Then
 					input_buffer = input_buffer.Remove(0, 4)
 				Else
@@ -722,7 +723,7 @@ Public Class spider
 				input_buffer = "/" & input_buffer
 				posicion = InStrRev(output_buffer, "/")
 				If posicion > 0 Then output_buffer = output_buffer.Remove(posicion - 1, output_buffer.Length - posicion + 1)
-			ElseIf InStr(input_buffer, ".") = 1 Or InStr(input_buffer, "..") = 1 Then
+			ElseIf input_buffer = "." Or input_buffer = ".." Then
 				If InStr(input_buffer, ".") = 1 Then
 					input_buffer = input_buffer.Remove(0, 1)
 				Else
@@ -749,12 +750,12 @@ Public Class spider
 		query = ""
 		fragment = ""
 		Dim posicion As Integer = InStr(url, ":")
-		If posicion > 0 Then
+		If posicion > 0 AndAlso Regex.IsMatch(Mid(url, 1, posicion - 1), "^[A-Za-z][A-Za-z0-9+.-]*$") Then
 			scheme = Mid(url, 1, posicion - 1)
 			url = Mid(url, posicion + 1)
 		End If
 		posicion = InStr(url, "//")
-		If posicion <> 0 Then
+		If posicion = 1 Then
 			url = Mid(url, posicion + 2)
 			posicion = InStr(url, "/")
 			If posicion > 0 Then
@@ -792,9 +793,9 @@ Public Class spider
 				query = Mid(url, query_pos + 1, fragment_pos - query_pos - 1)
 				fragment = Mid(url, fragment_pos + 1)
 			Else
+				' The "?" lies inside the fragment, so there is no query.
 				path = Mid(url, 1, fragment_pos - 1)
-				query = Mid(url, fragment_pos + 1, query_pos - fragment_pos - 1)
-				fragment = Mid(url, query_pos + 1)
+				fragment = Mid(url, fragment_pos + 1)
 			End If
 		ElseIf query_pos = 0 And fragment_pos <> 0 Then
 			path = Mid(url, 1, fragment_pos - 1)
@@ -854,7 +855,7 @@ Public Class spider
 						' If a redirect has no Location header, the current hop is returned.
 						If location = "" Then Return url
 						If location.IndexOf("://", StringComparison.Ordinal) = -1 Then
-							Dim uri As New Uri(New Uri(url), location)
+							Dim uri As New Uri(New Uri(Me.CanonizeURL1(url)), location)
 							location = uri.ToString()
 						End If
 					Case HttpStatusCode.NotModified, HttpStatusCode.Unused

@@ -111,7 +111,8 @@ Module utils
             ' 9 is the length of "</script>". The lowered copy is used only for case-insensitive
             ' searching.
             final = InStr(no, str.ToLower, "</script>")
-            substr = Mid(str, no, final - no + 9)
+            ' A script left open runs to the end of the text.
+            If final = 0 Then substr = Mid(str, no) Else substr = Mid(str, no, final - no + 9)
             str = Replace(str, substr, "")
             no = InStr(str.ToLower, "<script")
         Loop
@@ -126,7 +127,7 @@ Module utils
         no = InStr(str.ToLower, "<style")
         Do Until no = 0
             final = InStr(no, str.ToLower, "</style>")
-            substr = Mid(str, no, final - no + 8)
+            If final = 0 Then substr = Mid(str, no) Else substr = Mid(str, no, final - no + 8)
             str = Replace(str, substr, "")
             no = InStr(str.ToLower, "<style")
         Loop
@@ -162,7 +163,7 @@ Module utils
     Public Function TwipsInPixels(ByVal intPixels As Integer) As Integer
         Dim intTwips As Integer
         Dim g As Graphics = Main.CreateGraphics()
-        intTwips = CInt(1440 / (intPixels * g.DpiX))
+        intTwips = CInt(intPixels * 1440 / g.DpiX)
         g.Dispose()
         Return intTwips
     End Function

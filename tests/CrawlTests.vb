@@ -15,6 +15,19 @@ Public Class CrawlTests
                 Assert.Equal("4 4 2 2 26 38", totals(grid))
                 Assert.StartsWith("Spidered: 4   Unspidered: 0   Failed: 1", WindowsApplication1.My.Forms.Main.LStatus.Text)
             End Using
+            Using site As New TestSite
+                site.Pages("/index.html") = "<html><body><p>Script left open</p><script>var a = 1;</body></html>"
+                Dim grid As DataGridView = crawl(site)
+                Assert.Equal("0 0 0 0 3 3", row_of(grid, site.Url & "index.html"))
+                Dim spider As New WindowsApplication1.spider
+                Assert.Equal(1, spider(site.Url & "index.html"))
+                Assert.Equal(site.Url & "index.html", spider.getunspideredurl(0))
+                Assert.Equal(1, spider.CrawlNext)
+                Assert.Equal(site.Url & "index.html", spider.getspideredurl(0))
+            End Using
+            Dim html As String = "<p>Style left open</p><style>p { color: red }"
+            WindowsApplication1.utils.remove_style(html)
+            Assert.Equal("<p>Style left open</p>", html)
         End Sub)
     End Sub
 
@@ -34,6 +47,9 @@ Public Class CrawlTests
                 Assert.Equal("0 0 0 0 4 4", row_of(grid, site.Url & "mapped.html"))
                 Assert.Equal("0 0 0 0 3 3", row_of(grid, site.Url & "inner.html"))
                 Assert.Equal(6, grid.Rows.Count)
+                WindowsApplication1.My.Forms.Main.TUrl.Text = site.Url.Substring(7) & "go"
+                WindowsApplication1.My.Forms.Main.BStart.PerformClick()
+                Assert.Equal(site.Url & "frames.html", grid.Rows(1).Cells(1).Value)
             End Using
         End Sub)
     End Sub
@@ -96,6 +112,19 @@ Public Class CrawlTests
             Using site As TestSite = shop_site()
                 Dim grid As DataGridView = crawl(site)
                 Assert.NotNull(row_of(grid, site.Url & "about.html"))
+                Assert.Equal(3, grid.Rows.Count)
+            End Using
+            filters = WindowsApplication1.My.Forms.Filters
+            filters.Show()
+            filters.BClear_only.PerformClick()
+            filters.TUrl_exclude.Text = "*b.html?part=2"
+            filters.BAdd_exclude.PerformClick()
+            filters.BOk.PerformClick()
+            Using site As New TestSite
+                site.Pages("/index.html") = "<html><body><a href=""b.html?part=1"">One</a> <a href=""b.html?part=2"">Two</a></body></html>"
+                site.Pages("/b.html") = "<html><body><p>Part</p></body></html>"
+                Dim grid As DataGridView = crawl(site)
+                Assert.Null(row_of(grid, site.Url & "b.html?part=2"))
                 Assert.Equal(3, grid.Rows.Count)
             End Using
         End Sub)

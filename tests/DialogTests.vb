@@ -19,6 +19,7 @@ Public Class DialogTests
             WindowsApplication1.My.Application.Run(New String() {})
             timer.Dispose()
             Assert.Equal(WindowsApplication1.My.Application.Info.Title & " Version " & WindowsApplication1.My.Application.Info.Version.ToString, splash)
+            Assert.Equal(150, WindowsApplication1.utils.TwipsInPixels(10))
         End Sub)
     End Sub
 
@@ -37,6 +38,14 @@ Public Class DialogTests
             settings.Show()
             Assert.True(settings.C0words.Checked And settings.Crtf.Checked And Not settings.Cpdf.Checked)
             Assert.Equal("GET", settings.ComboBox1.Text)
+            settings.BCancel.PerformClick()
+            WindowsApplication1.My.Settings.reg_method = ""
+            settings = WindowsApplication1.My.Forms.Settings
+            settings.Show()
+            settings.C0words.Checked = False
+            Assert.Equal(0, count_messages(Sub() settings.BOk.PerformClick()))
+            WindowsApplication1.My.Settings.Reload()
+            Assert.Equal("0", WindowsApplication1.My.Settings.Hide_0_words)
         End Sub)
     End Sub
 

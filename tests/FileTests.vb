@@ -29,6 +29,7 @@ Public Class FileTests
                 grid = crawl(site)
                 Assert.Null(row_of(grid, site.Url & "doc.txt"))
                 Assert.Equal(4, grid.Rows.Count)
+                Assert.Equal(0, New WindowsApplication1.spider().file_spidered(0))
             End Using
         End Sub)
     End Sub
