@@ -179,6 +179,11 @@ Public Class spider
 			unspidered_list.Add(CanonizeURL1(url))
 			stop_spider = False
 			If wc.IsBusy Then wc.CancelAsync()
+			' The cancel completes through the message loop, and the client takes no new download
+			' until it has.
+			While wc.IsBusy
+				Application.DoEvents()
+			End While
 			Return 1
 		End Get
 	End Property

@@ -162,6 +162,10 @@ Public Class CrawlTests
                 Assert.Equal(2, grid.Rows.Count)
                 Assert.Equal("2 4 2 2 13 23", totals(grid))
                 Assert.True(main.BStart.Enabled)
+                site.Held = Nothing
+                main.BStart.PerformClick()
+                Assert.Equal("1 0 0 0 8 9", row_of(grid, site.Url & "about.html"))
+                Assert.Equal(6, grid.Rows.Count)
             End Using
         End Sub)
     End Sub
