@@ -559,10 +559,12 @@ Public Class spider
 		Return Not IsNothing(Me.ObjDocument.body.innerText) Or InStr(LCase(Me.ObjDocument.body.innerHTML), "<frame") > 0
 	End Function
 	''' <summary>
-	''' e.Result throws when the download failed or was cancelled. got_response is still set so the
-	''' wait loop in CrawlNext ends, and an empty wcstr then lands the url in failed_list.
+	''' e.Result throws when the download failed. got_response is still set so the wait loop in
+	''' CrawlNext ends, and an empty wcstr then lands the url in failed_list. The download that
+	''' Initialize cancels after a stop can complete during the next wait, and is ignored.
 	''' </summary>
 	Private Sub get_html_async(ByVal sender As Object, ByVal e As System.Net.DownloadStringCompletedEventArgs)
+		If e.Cancelled Then Return
 		Try
 			Me.wcstr = e.Result
 			Me.got_response = True
