@@ -714,7 +714,7 @@ Public Class spider
 				Else
 					input_buffer = input_buffer.Remove(0, 2)
 				End If
-			ElseIf (InStr(input_buffer, "/./") = 1 Or input_buffer = "/.") And InStr(input_buffer, "/..") <> 1 Then
+			ElseIf InStr(input_buffer, "/./") = 1 Or input_buffer = "/." Then
 				If InStr(input_buffer, "/./") = 1 Then
 					input_buffer = input_buffer.Remove(0, 3)
 				Else
