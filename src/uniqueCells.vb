@@ -6,7 +6,6 @@ Module uniqueCells
         Main.cells.Add(str, Nothing)
     End Sub
     Function find_cell(ByVal str As String) As Boolean
-        Dim i As Boolean = False
         find_cell = Main.cells.Contains(str)
     End Function
     ''' <summary>
@@ -53,7 +52,6 @@ Module uniqueCells
         stb.Append(".", 1)
         Dim vec() As String
         vec = Split(stb.ToString, ".")
-        Dim cont As Integer = 0
         Dim i As Integer
         For i = 0 To vec.Length - 1
             If vec(i).Length > 0 Then

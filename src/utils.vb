@@ -31,7 +31,7 @@ Module utils
             ' 0 = words and numbers
             ' 1 = only words
             If Not String.IsNullOrEmpty(words(i)) Then
-                If (not_count_numeric = 0 Or (not_count_numeric = 1 And Not IsNumeric(words(i)) <> False)) Then
+                If (not_count_numeric = 0 Or (not_count_numeric = 1 And Not IsNumeric(words(i)))) Then
                     cont = cont + 1
                 End If
             End If
