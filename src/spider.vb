@@ -170,8 +170,7 @@ Public Class spider
 			LastURL = ""
 
 			Dim posicion As Integer
-			Dim redirected_url As String = getRedirection(url)
-			url = redirected_url
+			url = getRedirection(url)
 			If InStr(url, "http://") > 0 Then Domain = Mid(url, 8) Else If InStr(url, "https://") > 0 Then Domain = Mid(url, 9) Else Domain = url
 			posicion = InStr(Domain, "/")
 			If posicion > 0 Then Domain = Mid(Domain, 1, posicion - 1)
@@ -250,9 +249,9 @@ Public Class spider
 					' Relative hrefs read back from it can therefore carry that prefix, which
 					' CanonizeURL1 strips.
 					Me.ObjDocument.open("about:blank", System.Reflection.Missing.Value, System.Reflection.Missing.Value, System.Reflection.Missing.Value)
-					Dim params4(0) As [Object]
-					params4(0) = wcstr
-					Me.ObjDocument.write(params4)
+					Dim params(0) As Object
+					params(0) = wcstr
+					Me.ObjDocument.write(params)
 					' This is the same COM document viewed through IHTMLDocument3. crawl1 and the
 					' LastHtml properties read links and tags through it.
 					Me.ObjDocument3 = Me.ObjDocument
@@ -442,7 +441,6 @@ Public Class spider
 						If Not in_excluded_list(hreflink) Then
 							If this_domain(hreflink) Then
 								ext = getextension(hreflink)
-								ext.ToLower()
 								If (StrComp(ext, "rtf") = 0 And Me.v_rtf) Or (StrComp(ext, "txt") = 0 And Me.v_txt) Or (StrComp(ext, "pdf") = 0 And Me.v_pdf) Then
 									unspidered_file_list.Add(hreflink)
 								Else
@@ -575,15 +573,15 @@ Public Class spider
 		End Try
 	End Sub
 	Function CanonizeURL1(ByVal url As String) As String
-		Dim url1 As String
+		Dim posicion As Integer
 		Dim p As String = ""
 		' Strips the about:blank or about: prefix that hrefs from the rewritten document can
 		' carry. For example, "about:blank" is 11 characters, so Mid(url, 12) keeps what follows
 		' it.
-		url1 = InStr(url, "about:blank")
-		If url1 = 1 Then url = Mid(url, 12)
-		url1 = InStr(url, "about:")
-		If url1 = 1 Then url = Mid(url, 7)
+		posicion = InStr(url, "about:blank")
+		If posicion = 1 Then url = Mid(url, 12)
+		posicion = InStr(url, "about:")
+		If posicion = 1 Then url = Mid(url, 7)
 		If Me.LastHtml.Length = 0 Then
 			If StrComp(Mid(url, 1, 5), "http:") <> 0 And StrComp(Mid(url, 1, 6), "https:") <> 0 Then
 				url = "http://" & url
@@ -825,14 +823,14 @@ Public Class spider
 	Private Function in_excluded_list(ByVal url As String) As Boolean
 		Dim i As Integer
 		For i = 0 To excluded_list.Count - 1
-			If Regex.IsMatch(url, excluded_list(i).ToString) Then Return True
+			If Regex.IsMatch(url, excluded_list(i)) Then Return True
 		Next i
 		Return False
 	End Function
 	Private Function in_count_only_list(ByVal url As String) As Boolean
 		Dim i As Integer
 		For i = 0 To count_only_list.Count - 1
-			If Regex.IsMatch(url, count_only_list(i).ToString) Then Return True
+			If Regex.IsMatch(url, count_only_list(i)) Then Return True
 		Next i
 		Return False
 	End Function
