@@ -48,10 +48,7 @@ Public Class Filters
 
     End Sub
 
-    ''' <summary>
-    ''' Handles the Clear button of the exclude list.
-    ''' </summary>
-    Private Sub Button1_Click(sender As Object, e As EventArgs) Handles BClear_exclude.Click
+    Private Sub BClear_exclude_Click(sender As Object, e As EventArgs) Handles BClear_exclude.Click
         LBox_exclude.Items.Clear()
         BDelete_exclude.Enabled = False
         BClear_exclude.Enabled = False
